@@ -1,9 +1,10 @@
 #!/bin/bash
-# Builds the site, then serves it at http://127.0.0.1:$PORT/Default.aspx (PORT defaults to 8080) until stopped.
+# Builds the site and serves it at http://127.0.0.1:${PORT:-8080}/Default.aspx until stopped.
 set -e
 cd "$(dirname "$0")"
 PORT=${PORT:-8080}
 dotnet build src/test.vbproj
+dotnet build stubs/ACAWebThumb/ACAWebThumb.vbproj
 run=$(mktemp -d)
 chmod 755 "$run"
 mkdir "$run/logs"
@@ -12,7 +13,6 @@ pid $run/nginx.pid;
 error_log stderr;
 events {}
 http {
-  access_log off;
   server {
     listen 127.0.0.1:$PORT;
     root $PWD/src;

@@ -18,7 +18,7 @@ Partial Class _Default
 
         ' get the snapshot
         ' create the object
-        oThumb = Server.CreateObject("ACAWebThumb.ThumbMaker")
+        oThumb = CreateObject("ACAWebThumb.ThumbMaker")
 
 
         ' define which page to snap

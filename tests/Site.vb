@@ -1,9 +1,9 @@
-' Starts the site with start.sh on port 18080, as a user would, and stops it when the tests end.
+' Runs start.sh on port 18080 while the tests last.
 Public Class Site
     Implements IDisposable
 
-    Public ReadOnly Folder As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../.."))
-    Public ReadOnly Client As New HttpClient With {.BaseAddress = New Uri("http://127.0.0.1:18080/"), .Timeout = TimeSpan.FromMinutes(2)}
+    Public ReadOnly Folder As String = Path.Combine(AppContext.BaseDirectory, "../../../..")
+    Public ReadOnly Client As New HttpClient With {.BaseAddress = New Uri("http://127.0.0.1:18080/")}
     Private ReadOnly server As Process
 
     Public Sub New()
