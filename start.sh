@@ -1,5 +1,5 @@
 #!/bin/bash
-# Builds the site and serves it at http://127.0.0.1:${PORT:-8080}/Default.aspx until stopped.
+# Builds and serves the site until stopped.
 set -e
 cd "$(dirname "$0")"
 PORT=${PORT:-8080}
@@ -20,7 +20,6 @@ http {
       include /etc/nginx/fastcgi_params;
       fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
       fastcgi_param PATH_INFO "";
-      fastcgi_index Default.aspx;
       fastcgi_pass 127.0.0.1:$((PORT + 1));
     }
   }

@@ -24,6 +24,10 @@ Partial Class _Default
         ' define which page to snap
         snapURL = txtURL.Text
         Label1.Text = "The snapshot from:" & Server.HtmlEncode(txtURL.Text)
+        If IsInternal(snapURL) Then
+            Label2.Text = "<b>Error</b>: Snap from " & Server.HtmlEncode(snapURL) & " refused: internal address.<br>"
+            Exit Sub
+        End If
 
         ' make the snapshot
         oThumb.SetURL(snapURL)
@@ -52,5 +56,21 @@ Partial Class _Default
 
 
     End Sub
+
+    ' true for an address on this machine or a private network, unless its host is SNAP_LOCAL_HOST
+    Private Function IsInternal(ByVal url As String) As Boolean
+        Dim oUri As Uri = Nothing
+        If Not Uri.TryCreate(url, UriKind.Absolute, oUri) AndAlso Not Uri.TryCreate("http://" & url, UriKind.Absolute, oUri) Then Return False
+        If oUri.Host = "" Then Return True
+        If oUri.Host = Environ("SNAP_LOCAL_HOST") Then Return False
+        Try
+            For Each address In Net.Dns.GetHostAddresses(oUri.DnsSafeHost)
+                Dim b = address.GetAddressBytes
+                If b(0) = 0 Or b(0) = 127 Or b(0) = 10 Or b(0) = 169 And b(1) = 254 Or b(0) = 172 And b(1) >> 4 = 1 Or b(0) = 192 And b(1) = 168 Or b(0) >= &HFC Then Return True
+            Next
+        Catch ex As Net.Sockets.SocketException
+        End Try
+        Return False
+    End Function
 
 End Class

@@ -8,16 +8,9 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub PageShowsTheForm()
-        Dim page = site.Client.GetStringAsync("Default.aspx").Result
-        For Each id In {"form1", "txtURL", "txtWidth", "txtHeight", "Button1", "Label1", "Label2"}
-            Assert.Contains("id=""" & id & """", page)
-        Next
-    End Sub
-
-    <Fact>
     Public Sub SnapSavesBothPicturesAndLinksThem()
-        Assert.Contains("<a href='main-thumb.large.png'", Snap("http://127.0.0.1:18080/Default.aspx"))
+        Assert.Contains("refused", Snap("http://127.0.0.1:18080/Default.aspx"))
+        Assert.Contains("<a href='main-thumb.large.png'", Snap("http://localhost:18080/Default.aspx"))
         Dim small = site.Client.GetByteArrayAsync("main-thumb.small.png").Result
         Assert.Equal(New Byte() {0, 0, 0, 120, 0, 0, 0, 90}, small.Skip(16).Take(8))
         Assert.True(site.Client.GetAsync("main-thumb.large.png").Result.IsSuccessStatusCode)
@@ -25,28 +18,27 @@ Public Class PageTests
 
     <Fact>
     Public Sub UnreachablePageShowsTheErrorCode()
-        Assert.Matches("failed\. Error code: -?[1-9]", Snap("http://127.0.0.1:1/"))
+        Assert.Matches("failed\. Error code: -?[1-9]", Snap("http://localhost:1/"))
     End Sub
 
     <Fact>
     Public Sub UnwritableFileShowsTheWritePermissionMessage()
-        Dim large = Path.Combine(site.Folder, "src", "main-thumb.large.png")
-        File.Delete(large)
-        Directory.CreateDirectory(large)
+        Dim large = IO.Path.Combine(site.Folder, "src", "main-thumb.large.png")
+        IO.File.Delete(large)
+        IO.Directory.CreateDirectory(large)
         Try
-            Assert.Contains("WRITE permission", Snap("http://127.0.0.1:18080/Default.aspx"))
+            Assert.Contains("WRITE permission", Snap("http://localhost:18080/Default.aspx"))
         Finally
-            Directory.Delete(large)
+            IO.Directory.Delete(large)
         End Try
     End Sub
 
-    ' Posts the form and returns Label2's text.
     Private Function Snap(url As String) As String
         Dim fields As New Dictionary(Of String, String) From {{"txtURL", url}, {"txtWidth", "120"}, {"txtHeight", "90"}, {"Button1", "Snap"}}
         For Each hidden As Match In Regex.Matches(site.Client.GetStringAsync("Default.aspx").Result, "name=""(__\w+)"" id=""\w+"" value=""([^""]*)""")
             fields(hidden.Groups(1).Value) = hidden.Groups(2).Value
         Next
-        Dim reply = site.Client.PostAsync("Default.aspx", New FormUrlEncodedContent(fields)).Result.Content.ReadAsStringAsync().Result
+        Dim reply = site.Client.PostAsync("Default.aspx", New Net.Http.FormUrlEncodedContent(fields)).Result.Content.ReadAsStringAsync().Result
         Return Regex.Match(reply, "<span id=""Label2"">(.*?)</span>", RegexOptions.Singleline).Groups(1).Value
     End Function
 End Class

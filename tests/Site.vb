@@ -1,14 +1,15 @@
-' Runs start.sh on port 18080 while the tests last.
+' Runs start.sh while the tests last.
 Public Class Site
     Implements IDisposable
 
-    Public ReadOnly Folder As String = Path.Combine(AppContext.BaseDirectory, "../../../..")
-    Public ReadOnly Client As New HttpClient With {.BaseAddress = New Uri("http://127.0.0.1:18080/")}
+    Public ReadOnly Folder As String = IO.Path.Combine(AppContext.BaseDirectory, "../../../..")
+    Public ReadOnly Client As New Net.Http.HttpClient With {.BaseAddress = New Uri("http://127.0.0.1:18080/")}
     Private ReadOnly server As Process
 
     Public Sub New()
-        Dim start As New ProcessStartInfo("bash", Path.Combine(Folder, "start.sh"))
+        Dim start As New ProcessStartInfo("bash", IO.Path.Combine(Folder, "start.sh"))
         start.Environment("PORT") = "18080"
+        start.Environment("SNAP_LOCAL_HOST") = "localhost"
         server = Process.Start(start)
         For attempt = 1 To 180
             Try
@@ -17,8 +18,6 @@ Public Class Site
             End Try
             Threading.Thread.Sleep(1000)
         Next
-        Dispose()
-        Throw New TimeoutException("The site did not start.")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -1,5 +1,4 @@
-' Stand-in for the ACAWebThumb.ThumbMaker COM component, which renders web pages to pictures.
-' It fetches the page over HTTP but renders nothing: SaveImage writes a blank PNG of the current size.
+' Stand-in for the ACAWebThumb.ThumbMaker COM component: it fetches the page but saves blank PNGs.
 <Runtime.InteropServices.ProgId("ACAWebThumb.ThumbMaker")>
 Public Class ThumbMaker
     Private url As String
@@ -12,12 +11,10 @@ Public Class ThumbMaker
 
     Public Function StartSnap() As Long
         Try
-            Using client As New WebClient
+            Using client As New Net.WebClient
                 client.DownloadData(url)
             End Using
             Return 0
-        Catch ex As WebException
-            Return ex.Status
         Catch ex As Exception
             Return ex.HResult
         End Try
@@ -30,8 +27,8 @@ Public Class ThumbMaker
 
     Public Function SaveImage(file As String) As Boolean
         Try
-            Using picture As New Bitmap(width, height), stream As New FileStream(file, FileMode.Create)
-                picture.Save(stream, Imaging.ImageFormat.Png)
+            Using picture As New Drawing.Bitmap(width, height), stream As New IO.FileStream(file, IO.FileMode.Create)
+                picture.Save(stream, Drawing.Imaging.ImageFormat.Png)
             End Using
             Return True
         Catch ex As Exception
