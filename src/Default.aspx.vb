@@ -13,8 +13,8 @@ Partial Class _Default
         dllPath = Server.MapPath("./")
 
         ' define the output filename
-        fullThumbFile = dllPath & "\\main-thumb.large.png"
-        smallThumbFile = dllPath & "\\main-thumb.small.png"
+        fullThumbFile = dllPath & "\main-thumb.large.png"
+        smallThumbFile = dllPath & "\main-thumb.small.png"
 
         ' get the snapshot
         ' create the object
