@@ -8,13 +8,13 @@ Partial Class _Default
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim fullThumbFile, smallThumbFile As Object, snapURL As String
-        Dim oThumb As Object, lngRetval As Long, blnRet1, blnRet2 As Boolean, dllPath
+        Dim oThumb As Object, lngRetval As Long, blnRet1, blnRet2 As Boolean, folder
 
-        dllPath = Server.MapPath("./")
+        folder = Server.MapPath("./")
 
         ' define the output filename
-        fullThumbFile = dllPath & "\main-thumb.large.png"
-        smallThumbFile = dllPath & "\main-thumb.small.png"
+        fullThumbFile = folder & "\main-thumb.large.png"
+        smallThumbFile = folder & "\main-thumb.small.png"
 
         ' get the snapshot
         ' create the object
